@@ -1,0 +1,42 @@
+Option Strict On
+Option Explicit On 
+
+Imports System.ComponentModel
+Imports System.IO
+
+Public Class Form3
+    Inherits System.Windows.Forms.Form
+
+    Public WriteOnly Property SetTitle() As String
+        Set(ByVal Value As String)
+            Me.Text = Value
+
+        End Set
+    End Property
+
+    Public WriteOnly Property DoPlay_Source() As String
+        Set(ByVal Value As String)
+            AxWindowsMediaPlayer1.URL = Value
+        End Set
+    End Property
+
+    Private Sub Form3_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles MyBase.Closing
+
+        Dim sourceFileName As String
+
+        ' The URL is cleared and the player disposed before File.Delete so the player no longer
+        ' holds the file.
+        Try
+            sourceFileName = AxWindowsMediaPlayer1.URL
+            AxWindowsMediaPlayer1.URL = ""
+            AxWindowsMediaPlayer1.Dispose()
+            File.Delete(sourceFileName)
+
+        Catch ex As Exception
+            ' If any step throws, the URL is put back and the window stays open.
+            AxWindowsMediaPlayer1.URL = sourceFileName
+            e.Cancel = True
+
+        End Try
+    End Sub
+End Class
