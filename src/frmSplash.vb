@@ -1,0 +1,23 @@
+''' <summary>
+''' Shown while Form1_Load looks for the archivers and players: the program's name.
+''' </summary>
+Public Class frmSplash
+    Inherits System.Windows.Forms.Form
+
+    Public Sub New()
+        MyBase.New()
+
+        Dim lblName As New Label
+        lblName.Dock = DockStyle.Fill
+        lblName.TextAlign = ContentAlignment.MiddleCenter
+        lblName.Font = New Font(lblName.Font.FontFamily, 16)
+        lblName.Text = Application.ProductName
+        Me.Controls.Add(lblName)
+        Me.FormBorderStyle = FormBorderStyle.FixedSingle
+        Me.ControlBox = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = FormStartPosition.CenterScreen
+        Me.ClientSize = New Size(320, 120)
+    End Sub
+
+End Class
