@@ -181,11 +181,14 @@ Public Class Form1
         ' Saved window and panel sizes are applied only when GetReg returns -1; otherwise the
         ' designer sizes stay.
         If GetReg() = -1 Then
+            ' Resizing Panel1 moves Splitter1, whose Splitter_Move overwrites typFL.posFilePanel, so
+            ' Panel2's saved size is taken first.
+            Dim posFilePanel As Size = typFL.posFilePanel
             Me.SetDesktopBounds(typFL.posLoc.X, typFL.posLoc.Y, typFL.posSize.Width, typFL.posSize.Height)
             Panel1.Width = typFL.posDirPanel.Width
             Panel1.Height = typFL.posDirPanel.Height
-            Panel2.Width = typFL.posFilePanel.Width
-            Panel2.Height = typFL.posFilePanel.Height
+            Panel2.Width = posFilePanel.Width
+            Panel2.Height = posFilePanel.Height
         End If
         '-- 2003/3/19 Reg from initialize file 
         If GetRegInit() = 0 Then

@@ -10,6 +10,9 @@ Imports System.Reflection
 ''' </summary>
 Friend Module Driver
 
+    ' The OnOpen timers still waiting, stopped by CloseAll so that none answers another test.
+    Private lstWaiting As New List(Of Timer)
+
     ''' <summary>
     ''' A new folder for one test, with a videos folder in it.
     ''' </summary>
@@ -92,6 +95,7 @@ Friend Module Driver
     ''' </summary>
     Sub OnOpen(ByVal strTypeName As String, ByVal act As Action(Of Form))
         Dim tmr As New Timer With {.Interval = 50}
+        lstWaiting.Add(tmr)
         AddHandler tmr.Tick, Sub()
                                  For Each frm As Form In Application.OpenForms
                                      If frm.GetType().Name = strTypeName AndAlso frm.Visible Then
@@ -160,6 +164,8 @@ Friend Module Driver
     ''' Closes every open window without asking.
     ''' </summary>
     Sub CloseAll()
+        lstWaiting.ForEach(Sub(tmr) tmr.Dispose())
+        lstWaiting.Clear()
         For Each frm As Form In Application.OpenForms.Cast(Of Form).ToArray()
             frm.Dispose()
         Next

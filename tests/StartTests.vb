@@ -29,4 +29,36 @@ Public Class StartTests
         Loop
         Assert.NotEqual(strTime, frm.StatusBar1.Panels(3).Text)
     End Sub
+
+    <Fact>
+    Public Sub ClosedWithYesTheWindowAndTheFolderComeBack()
+        Directory.CreateDirectory(strDir & "/videos/sub")
+        Dim frm As Form1 = StartForm1(strDir)
+        frm.SetDesktopBounds(40, 50, 700, 500)
+        frm.Panel1.Width = 150
+        frm.Panel2.Height = 120
+        frm.DirListBox1.SelectedIndex = frm.DirListBox1.Items.Count - 1
+        Application.DoEvents()
+
+        AnswerMessage(DialogResult.Yes, New List(Of String))
+        frm.Close()
+        frm = StartAgain()
+
+        Assert.Equal(New Rectangle(40, 50, 700, 500), frm.DesktopBounds)
+        Assert.Equal(150, frm.Panel1.Width)
+        Assert.Equal(120, frm.Panel2.Height)
+        Assert.Equal(strDir & "/videos/sub", frm.DirListBox1.Path)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingAnsweredNoKeepsTheWindowOpen()
+        Dim frm As Form1 = StartForm1(strDir)
+        Dim lstTexts As New List(Of String)
+
+        AnswerMessage(DialogResult.No, lstTexts)
+        frm.Close()
+
+        Assert.Equal("そのまま Playerを終了します。" & vbCr & "よろしいですか？", lstTexts.Single())
+        Assert.True(frm.Visible)
+    End Sub
 End Class
