@@ -15,13 +15,13 @@ Public Class Form5
 
         Dim lblTempDir As New Label
         Dim lblFavoritesDir As New Label
-        lblTempDir.SetBounds(16, 20, 96, 16)
+        lblTempDir.SetBounds(16, 20, 120, 16)
         lblTempDir.Text = "Tempフォルダ"
-        txtTempDir.SetBounds(120, 16, 280, 19)
+        txtTempDir.SetBounds(144, 16, 256, 19)
         txtTempDir.Text = typInit.strTempDir
-        lblFavoritesDir.SetBounds(16, 52, 96, 16)
+        lblFavoritesDir.SetBounds(16, 52, 120, 16)
         lblFavoritesDir.Text = "お気に入りフォルダ"
-        txtFavoritesDir.SetBounds(120, 48, 280, 19)
+        txtFavoritesDir.SetBounds(144, 48, 256, 19)
         txtFavoritesDir.Text = typInit.strFavoritesDir
         btnOK.SetBounds(248, 88, 72, 24)
         btnOK.Text = "OK"

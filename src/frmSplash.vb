@@ -20,4 +20,13 @@ Public Class frmSplash
         Me.ClientSize = New Size(320, 120)
     End Sub
 
+    ''' <summary>
+    ''' Paints the splash at once. Under X11 a window shown is mapped only when its events are
+    ''' handled, so they are handled first.
+    ''' </summary>
+    Public Overrides Sub Refresh()
+        Application.DoEvents()
+        MyBase.Refresh()
+    End Sub
+
 End Class
