@@ -77,7 +77,8 @@ Public Module Unlha32
     Private ReadOnly rxEntry As New Regex("^.{22}\s*(\d+)\s+\S+\s+\S+\s+\S+\s+\S+ (.+)$")
 
     ''' <summary>
-    ''' Runs lhasa; Nothing when it can't be started.
+    ''' Runs lhasa and returns its exit code, its output in strOutput; throws Win32Exception when
+    ''' lhasa can't be started.
     ''' </summary>
     Private Function RunLha(ByVal strArgs As String, ByRef strOutput As String) As Integer
         Dim psi As New ProcessStartInfo(LHA_COMMAND, strArgs)
