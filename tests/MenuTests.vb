@@ -1,5 +1,6 @@
 ''' <summary>
-''' Sorting the list and the options dialog (issue 9).
+''' Sorting the list and the options dialog (issue 9); the menus offered per selection, list clear,
+''' the view modes, version info and help (issue 12).
 ''' </summary>
 Public Class MenuTests
     Implements IDisposable
@@ -52,5 +53,86 @@ Public Class MenuTests
         frm.MenuItem7.PerformClick()
 
         Assert.True(File.Exists(strNewFavorites & "/a.wmv"))
+    End Sub
+
+    <Fact>
+    Public Sub MenusOfferWhatTheSelectionAllowsAndTheFavoritesListAddsNothing()
+        MakeFile(strVideos & "/a.wmv", 10)
+        MakeZip(strVideos, "clips.zip", "a.wmv")
+        Directory.CreateDirectory(strDir & "/Favorites")
+        File.Copy(strVideos & "/clips.zip", strDir & "/Favorites/clips.zip")
+        Dim frm As Form1 = StartForm1(strDir)
+        Dim rightButton As New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)
+
+        SelectFile(frm, "clips.zip")
+        frm.MenuItem1.PerformSelect()
+        Assert.Equal(New Boolean() {False, True, True}, New Boolean() {frm.MenuItem2.Enabled, frm.MenuItem3.Enabled, frm.MenuItem7.Enabled})
+        SelectEntry(frm, "a.wmv")
+        frm.MenuItem1.PerformSelect()
+        Assert.True(frm.MenuItem2.Enabled)
+
+        Raise(frm.ListView1, "OnMouseDown", rightButton)
+        Assert.Same(frm.ContextMenu1, frm.ListView1.ContextMenu)
+        Assert.True(frm.MenuItem16.Visible AndAlso frm.MenuItem16.Enabled AndAlso frm.MenuItem17.Visible AndAlso frm.MenuItem17.Enabled)
+
+        frm.MenuItem10.PerformClick()
+        SelectEntry(frm, "a.wmv")
+        Raise(frm.ListView1, "OnMouseDown", rightButton)
+        Assert.True(frm.MenuItem16.Enabled)
+        Assert.False(frm.MenuItem17.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub ListClearEmptiesTheListAndPanelsAndTheViewMenusSetTheView()
+        MakeFile(strVideos & "/a.wmv", 10)
+        MakeZip(strVideos, "clips.zip", "a.wmv")
+        Dim frm As Form1 = StartForm1(strDir)
+        SelectFile(frm, "clips.zip")
+        SelectEntry(frm, "a.wmv")
+
+        frm.MenuItem18.PerformClick()
+        Assert.Empty(frm.ListView1.Items)
+        Assert.Equal("", frm.StatusBar1.Panels(0).Text & frm.StatusBar1.Panels(1).Text)
+
+        For Each kvView As KeyValuePair(Of MenuItem, View) In New Dictionary(Of MenuItem, View) From {
+                {frm.MenuItem29, View.SmallIcon}, {frm.MenuItem30, View.List}, {frm.MenuItem31, View.Details}}
+            kvView.Key.PerformClick()
+            Assert.Equal(kvView.Value, frm.ListView1.View)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub VersionInfoShowsTheProgramsNameAndOKClosesIt()
+        Dim frm As Form1 = StartForm1(strDir)
+        Dim strShown As String = ""
+
+        OnOpen("VerInfoDialog", Sub(dlg)
+                                    strShown = String.Join("|", dlg.Controls.Cast(Of Control).Select(Function(ctl) ctl.Text))
+                                    CType(dlg.AcceptButton, Button).PerformClick()
+                                End Sub)
+        frm.MenuItem15.PerformClick()
+
+        Assert.Contains(Application.ProductName, strShown)
+        Assert.Null(OpenForm("VerInfoDialog"))
+    End Sub
+
+    <Fact>
+    Public Sub HelpOpensTheHelpFileBesideTheProgramInTheViewer()
+        Dim strViewer As String = strDir & "/viewer.sh"
+        Dim strOpened As String = strDir & "/opened.txt"
+        File.WriteAllText(strViewer, "#!/bin/sh" & vbLf & "printf %s ""$1"" > " & strOpened & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & strViewer).WaitForExit()
+        Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", strViewer)
+        Dim frm As Form1 = StartForm1(strDir)
+
+        frm.MenuItem14.PerformClick()
+        Dim dtEnd As Date = Now.AddSeconds(5)
+        Do Until File.Exists(strOpened) OrElse Now > dtEnd
+            Threading.Thread.Sleep(50)
+        Loop
+
+        Dim strHelpFile As String = File.ReadAllText(strOpened)
+        Assert.Equal("SONOMAMA.chm", Path.GetFileName(strHelpFile))
+        Assert.True(File.Exists(strHelpFile))
     End Sub
 End Class
