@@ -120,7 +120,7 @@ Public Class MenuTests
     Public Sub HelpOpensTheHelpFileBesideTheProgramInTheViewer()
         Dim strViewer As String = strDir & "/viewer.sh"
         Dim strOpened As String = strDir & "/opened.txt"
-        File.WriteAllText(strViewer, "#!/bin/sh" & vbLf & "printf %s ""$1"" > " & strOpened & vbLf)
+        File.WriteAllText(strViewer, "#!/bin/sh" & vbLf & "printf %s ""$1"" > " & strOpened & ".part && mv " & strOpened & ".part " & strOpened & vbLf)
         Diagnostics.Process.Start("chmod", "+x " & strViewer).WaitForExit()
         Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", strViewer)
         Dim frm As Form1 = StartForm1(strDir)
