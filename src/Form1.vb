@@ -619,12 +619,12 @@ Public Class Form1
         If strFile.Length = 0 Then
             strFile = System.IO.Path.GetFileName(strPath)
         End If
-        ' アビ　1/8追加
-        If MenuItem10.Checked AndAlso strPath.Length = 0 Then
-            strPath = ListView1.SelectedItems(0).SubItems(2).Text
-        End If
-
         Try
+            ' アビ　1/8追加
+            If MenuItem10.Checked AndAlso strPath.Length = 0 Then
+                strPath = ListView1.SelectedItems(0).SubItems(2).Text
+            End If
+
             Select Case System.IO.Path.GetExtension(strFile).ToLower
                 ' An archive with no entry chosen is not playable.
                 Case EXT_LZH, EXT_ZIP
@@ -645,9 +645,10 @@ Public Class Form1
                 Case EXT_LZH
                     Dim strDeCommand As String, strLogFile As String
                     Dim dwRet As Integer, intRecovery As Integer
-                    ' Example: archive C:\a.lzh, temp D:\T and entry x.wmv give "e C:\a.lzh -a1 -c
-                    ' -p D:\T\ x.wmv". The entry lands in the temp folder under its own name.
-                    strDeCommand = "e " & strPath & " -a1 -c -p " & typInit.strTempDir & "\" & " " & strFile
+                    ' Example: archive C:\a.lzh, temp D:\T and entry x.wmv give "e "C:\a.lzh" -a1 -c
+                    ' -p "D:\T\" "x.wmv"", each path quoted so that a space does not split it. The
+                    ' entry lands in the temp folder under its own name.
+                    strDeCommand = "e """ & strPath & """ -a1 -c -p """ & typInit.strTempDir & "\" & """ """ & strFile & """"
                     strLogFile = typInit.strTempDir & "\" & "Log\lzhlogs.txt"
                     intRecovery = 1024
                     ' A result of -1 (the DLL already running) aborts the extraction without a
@@ -658,13 +659,15 @@ Public Class Form1
                     Else
                         dwRet = Unlha(Me.Handle.ToInt32(), strDeCommand, strLogFile, intRecovery)
                     End If
+                    ' Any result but 0 means the entry was not extracted, so no player is opened.
+                    If dwRet <> 0 Then ShowErrorMessage(strFile & "を解凍できませんでした。") : Me.Cursor = Cursors.Default : Exit Sub
 
                 Case EXT_ZIP
                     Dim strDeCommand As String, strLogFile As String
                     Dim dwRet As Integer, intRecovery As Integer
-                    ' Example: archive C:\a.zip, temp D:\T and entry x.wmv give "-xv C:\a.zip
-                    ' D:\T\ x.wmv".
-                    strDeCommand = "-xv " & strPath & " " & typInit.strTempDir & "\" & " " & strFile
+                    ' Example: archive C:\a.zip, temp D:\T and entry x.wmv give "-xv "C:\a.zip"
+                    ' "D:\T\" "x.wmv"".
+                    strDeCommand = "-xv """ & strPath & """ """ & typInit.strTempDir & "\" & """ """ & strFile & """"
                     strLogFile = typInit.strTempDir & "\" & "Log\lzhlogs.txt"
                     intRecovery = 1024
                     If UnZipGetRunning() = -1 Then  ' 常駐してる場合は-1
@@ -673,6 +676,7 @@ Public Class Form1
                     Else
                         dwRet = UnZip(Me.Handle.ToInt32(), strDeCommand, strLogFile, intRecovery)
                     End If
+                    If dwRet <> 0 Then ShowErrorMessage(strFile & "を解凍できませんでした。") : Me.Cursor = Cursors.Default : Exit Sub
 
                 Case EXT_WMV, EXT_AVI, EXT_MPG, EXT_MPEG, EXT_RM, EXT_RAM
                     ' Loose files are copied with overwrite so that every source plays from the
@@ -1039,7 +1043,12 @@ Public Class Form1
                             MessageBoxButtons.OKCancel, _
                             MessageBoxIcon.Question) = DialogResult.OK Then
 
-            File.Delete(strPathFileName)
+            Try
+                File.Delete(strPathFileName)
+            Catch ex As Exception
+                ShowErrorMessage(ex.Message)
+                Exit Sub
+            End Try
 
             'リストクリア
             FileListBox1.Refresh()
@@ -1158,8 +1167,15 @@ Public Class Form1
         If frm.ShowDialog = DialogResult.OK Then
             strNewFilename = frm.GetNewFileName
             ' Only the base name is edited; the old extension is kept. For example, "clip.lzh"
-            ' renamed to "new" becomes "new.lzh".
-            File.Move(strPathFileName, FileListBox1.Path & "\" & strNewFilename & Path.GetExtension(strOldFilename))
+            ' renamed to "new" becomes "new.lzh". If that name is taken, the error is shown and
+            ' nothing is renamed.
+            Try
+                File.Move(strPathFileName, FileListBox1.Path & "\" & strNewFilename & Path.GetExtension(strOldFilename))
+            Catch ex As Exception
+                ShowErrorMessage(ex.Message)
+                frm.Dispose()
+                Exit Sub
+            End Try
             FileListBox1.Refresh()
             Dim index As Integer
             For index = 0 To FileListBox1.Items.Count - 1

@@ -40,9 +40,12 @@ Public Class Form2
             File.Delete(sourceFileName)
 
         Catch ex As Exception
-            ' On any failure the source is put back and the window stays open.
-            AxRealAudio1.Source = sourceFileName
-            e.Cancel = True
+            ' On a failure before Dispose the source is put back and the window stays open. Once
+            ' the control is disposed the window closes, and the copy is left for the next start.
+            If Not AxRealAudio1.IsDisposed Then
+                AxRealAudio1.Source = sourceFileName
+                e.Cancel = True
+            End If
 
         End Try
     End Sub

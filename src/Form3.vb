@@ -33,9 +33,12 @@ Public Class Form3
             File.Delete(sourceFileName)
 
         Catch ex As Exception
-            ' If any step throws, the URL is put back and the window stays open.
-            AxWindowsMediaPlayer1.URL = sourceFileName
-            e.Cancel = True
+            ' If a step before Dispose throws, the URL is put back and the window stays open. Once
+            ' the player is disposed the window closes, and the copy is left for the next start.
+            If Not AxWindowsMediaPlayer1.IsDisposed Then
+                AxWindowsMediaPlayer1.URL = sourceFileName
+                e.Cancel = True
+            End If
 
         End Try
     End Sub

@@ -63,6 +63,14 @@ Friend Module ArchiveHandles
         Return strPath.Replace("\"c, "/"c)
     End Function
 
+    ''' <summary>
+    ''' The words of a command line as the DLLs read it: split at spaces, a double-quoted word
+    ''' kept whole and without its quotes.
+    ''' </summary>
+    Function SplitCommand(ByVal szCmdLine As String) As String()
+        Return Regex.Matches(szCmdLine, """([^""]*)""|\S+").Cast(Of Match).Select(Function(m) If(m.Groups(1).Success, m.Groups(1).Value, m.Value)).ToArray()
+    End Function
+
     Function CountOf(ByVal lstEntries As List(Of tagINDIVIDUALINFO)) As Integer
         Return If(lstEntries Is Nothing, 0, lstEntries.Count)
     End Function
@@ -153,12 +161,13 @@ Public Module Unlha32
     End Function
 
     ''' <summary>
-    ''' "e archive -a1 -c -p dir\ entry": extracts the entry into dir, overwriting; 0 on success.
+    ''' "e archive -a1 -c -p dir\ entry", each word quoted where it holds a space: extracts the
+    ''' entry into dir, overwriting; 0 on success.
     ''' </summary>
     Public Function Unlha(ByVal hwnd As Integer, ByVal szCmdLine As String, ByVal szOutput As String, ByVal dwSize As Integer) As Integer
-        Dim m As Match = Regex.Match(szCmdLine, "^e (.+) -a1 -c -p (.+?\\) (.+)$")
-        If Not m.Success Then Return -1
-        Return RunLha("efiw=""" & UnixPath(m.Groups(2).Value) & """ """ & UnixPath(m.Groups(1).Value) & """ """ & m.Groups(3).Value & """", "")
+        Dim strWords() As String = SplitCommand(szCmdLine)
+        If strWords.Length <> 7 OrElse strWords(0) <> "e" OrElse Not strWords(5).EndsWith("\") Then Return -1
+        Return RunLha("efiw=""" & UnixPath(strWords(5)) & """ """ & UnixPath(strWords(1)) & """ """ & strWords(6) & """", "")
     End Function
 End Module
 
@@ -216,15 +225,16 @@ Public Module UnZip32
     End Function
 
     ''' <summary>
-    ''' "-xv archive dir\ entry": extracts the entry into dir, overwriting; 0 on success.
+    ''' "-xv archive dir\ entry", each word quoted where it holds a space: extracts the entry into
+    ''' dir, overwriting; 0 on success.
     ''' </summary>
     Public Function UnZip(ByVal hwnd As Integer, ByVal szCmdLine As String, ByVal szOutput As String, ByVal dwSize As Integer) As Integer
-        Dim m As Match = Regex.Match(szCmdLine, "^-xv (.+?\.zip) (.+?\\) (.+)$", RegexOptions.IgnoreCase)
-        If Not m.Success Then Return -1
-        Using zip As New ZipArchive(File.OpenRead(m.Groups(1).Value))
-            Dim entry As ZipArchiveEntry = zip.GetEntry(m.Groups(3).Value)
+        Dim strWords() As String = SplitCommand(szCmdLine)
+        If strWords.Length <> 4 OrElse strWords(0) <> "-xv" OrElse Not strWords(2).EndsWith("\") Then Return -1
+        Using zip As New ZipArchive(File.OpenRead(strWords(1)))
+            Dim entry As ZipArchiveEntry = zip.GetEntry(strWords(3))
             If entry Is Nothing Then Return 1
-            Using src As Stream = entry.Open(), dst As Stream = File.Create(m.Groups(2).Value & m.Groups(3).Value)
+            Using src As Stream = entry.Open(), dst As Stream = File.Create(strWords(2) & strWords(3))
                 src.CopyTo(dst)
             End Using
         End Using

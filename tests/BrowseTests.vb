@@ -72,6 +72,18 @@ Public Class BrowseTests
         Assert.True(File.Exists(strVideos & "/renamed.lzh"))
         Assert.Equal(New String() {"b.ZIP", "c.wmv", "renamed.lzh"}, FileNames(frm))
         Assert.Equal("renamed.lzh", frm.FileListBox1.FileName)
+
+        ' A name that is taken is reported, and nothing is renamed.
+        Dim lstTexts As New List(Of String)
+        MakeFile(strVideos & "/taken.lzh", 10)
+        OnOpen("Form4", Sub(frm4)
+                            CType(frm4, Form4).TextBox1.Text = "taken"
+                            CType(frm4, Form4).Button1.PerformClick()
+                        End Sub)
+        AnswerMessage(DialogResult.OK, lstTexts)
+        frm.MenuItem22.PerformClick()
+        Assert.Single(lstTexts)
+        Assert.True(File.Exists(strVideos & "/renamed.lzh"))
     End Sub
 
     <Fact>

@@ -14,6 +14,14 @@ Friend Module Driver
     Private lstWaiting As New List(Of Timer)
 
     ''' <summary>
+    ''' An exception that a handler lets out fails the test, where Mono would show its modal
+    ''' exception dialog and wait.
+    ''' </summary>
+    Sub New()
+        AddHandler Application.ThreadException, Sub(sender, e) Throw e.Exception
+    End Sub
+
+    ''' <summary>
     ''' A new folder for one test, with a videos folder in it.
     ''' </summary>
     Function NewFolder() As String
