@@ -1,5 +1,5 @@
 ''' <summary>
-''' The videos listed from LZH and ZIP archives, with their icons (issues 6 and 7).
+''' The videos listed from LZH and ZIP archives, with their icons.
 ''' </summary>
 Public Class ArchiveTests
     Implements IDisposable

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The drive, folder and file lists, and what the file list's menus do to files (issue 5).
+''' The drive, folder and file lists, and what the file list's menus do to files.
 ''' </summary>
 Public Class BrowseTests
     Implements IDisposable

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The licence check that every start passes through (issue 4).
+''' The licence check that every start passes through.
 ''' </summary>
 Public Class LicenseTests
     Implements IDisposable

@@ -1,6 +1,6 @@
 ''' <summary>
-''' Sorting the list and the options dialog (issue 9); the menus offered per selection, list clear,
-''' the view modes, version info and help (issue 12).
+''' Sorting the list and the options dialog; the menus offered per selection, list clear,
+''' the view modes, version info and help.
 ''' </summary>
 Public Class MenuTests
     Implements IDisposable

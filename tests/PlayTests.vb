@@ -1,6 +1,6 @@
 ''' <summary>
-''' Playing an entry or a loose video through a copy in Temp (issue 8); paths with a space, a copy
-''' that can't be deleted and the favorites list with nothing selected (issue 16).
+''' Playing an entry or a loose video through a copy in Temp; paths with a space, a copy
+''' that can't be deleted and the favorites list with nothing selected.
 ''' </summary>
 Public Class PlayTests
     Implements IDisposable

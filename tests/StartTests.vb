@@ -1,5 +1,5 @@
 ''' <summary>
-''' The start, the window's layout and place kept across starts (issues 2 and 3).
+''' The start, the window's layout and place kept across starts.
 ''' </summary>
 Public Class StartTests
     Implements IDisposable
