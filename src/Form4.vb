@@ -43,24 +43,23 @@ Public Class Form4
         If TextBox1.TextLength = 0 Then
             e.Cancel = True
         Else
-            Dim Dummy(8) As String
-            Dim DummyProhibitWord As String() = Dummy
+            Dim ProhibitWord(8) As String
             Dim ProhibitWordItem As String
             Dim Index As Integer
 
-            Dummy(0) = "\"
-            Dummy(1) = "/"
-            Dummy(2) = ":"
-            Dummy(3) = "*"
-            Dummy(4) = "?"
-            Dummy(5) = Chr(34)
-            Dummy(6) = "<"
-            Dummy(7) = ">"
-            Dummy(8) = "|"
+            ProhibitWord(0) = "\"
+            ProhibitWord(1) = "/"
+            ProhibitWord(2) = ":"
+            ProhibitWord(3) = "*"
+            ProhibitWord(4) = "?"
+            ProhibitWord(5) = Chr(34)
+            ProhibitWord(6) = "<"
+            ProhibitWord(7) = ">"
+            ProhibitWord(8) = "|"
 
 
             ' Stops at the first forbidden character found, so only one message is shown.
-            For Each ProhibitWordItem In DummyProhibitWord
+            For Each ProhibitWordItem In ProhibitWord
                 Index = TextBox1.Text.IndexOf(ProhibitWordItem)
                 If Index >= 0 Then
                     MessageBox.Show("ファイル名に \ / * ? "" < > | は使えません。", "入力エラー", _
