@@ -364,9 +364,8 @@ Public Class Form1
                     ' Running ?
                     If Not typInit.bUNLHA Then Exit Sub
                     If UnlhaGetVersion = 0 Then Exit Sub
-                    Dim intChk As Integer = UnlhaGetRunning()
                     ' -1 is treated as busy, and the archive is not listed.
-                    If intChk = -1 Then Exit Sub
+                    If UnlhaGetRunning() = -1 Then Exit Sub
                     If UnlhaCheckArchive(strTmp, 1) = 0 Then Exit Sub
 
                     Me.Cursor = Cursors.WaitCursor
@@ -398,8 +397,7 @@ Public Class Form1
                 Case EXT_ZIP
                     If Not typInit.bUNZIP Then Exit Sub
                     If UnZipGetVersion = 0 Then Exit Sub
-                    Dim intChk As Integer = UnZipGetRunning()
-                    If intChk = -1 Then Exit Sub
+                    If UnZipGetRunning() = -1 Then Exit Sub
                     If UnZipCheckArchive(strTmp, 1) = 0 Then Exit Sub
 
                     Me.Cursor = Cursors.WaitCursor
@@ -524,7 +522,7 @@ Public Class Form1
             ' The "/" operator divides as Double before rounding. For example, 1,536 bytes gives
             ' 1.5 and rounds to 2 KB, while 512 bytes gives 0.5 and Math.Round's default to-even
             ' rule gives 0 KB.
-            dblDataSize = Math.Round(CDbl(intSize / 1024), 0)
+            dblDataSize = Math.Round(intSize / 1024, 0)
             strDataSize = dblDataSize.ToString("#,##0") & " KB"
             lvAddItem.SubItems.Add(strDataSize)
             lvAddItem.SubItems.Add(strPathFile)
