@@ -60,8 +60,9 @@ Friend Module Driver
     Sub MakeZip(ByVal strDir As String, ByVal strArchive As String, ByVal ParamArray strFiles() As String)
         Using zip As New ZipArchive(File.Create(Path.Combine(strDir, strArchive)), ZipArchiveMode.Create)
             For Each strFile As String In strFiles
+                Dim bytData As Byte() = File.ReadAllBytes(Path.Combine(strDir, strFile))
                 Using dst As Stream = zip.CreateEntry(strFile).Open()
-                    dst.Write(File.ReadAllBytes(Path.Combine(strDir, strFile)), 0, CInt(New FileInfo(Path.Combine(strDir, strFile)).Length))
+                    dst.Write(bytData, 0, bytData.Length)
                 End Using
             Next
         End Using
